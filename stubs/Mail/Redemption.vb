@@ -13,10 +13,7 @@ Namespace Redemption
         ''' <summary>
         ''' Set to Outlook's NameSpace.MAPIOBJECT to work on the same mailbox.
         ''' </summary>
-        Public Property MAPIOBJECT As Object
-            Get
-                Return m_mailbox
-            End Get
+        Public WriteOnly Property MAPIOBJECT As Object
             Set(ByVal value As Object)
                 m_mailbox = CType(value, Mailbox)
             End Set
