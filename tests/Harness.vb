@@ -61,7 +61,7 @@ Public MustInherit Class PageHarness
         Return missives
     End Function
 
-    Protected Function OpenPage() As UC1
+    Protected Sub OpenPage()
         Host = New TestHost
         Page = New UC1
         CType(Page, ElnetoInterfaceEngine.IModulePropAPI).SetHost(Host)
@@ -69,8 +69,7 @@ Public MustInherit Class PageHarness
         window.Controls.Add(Page)
         window.Show()
         Application.DoEvents()
-        Return Page
-    End Function
+    End Sub
 
     Protected Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
         Return CType(parent.Controls.Find(name, True).Single(), T)

@@ -12,14 +12,15 @@ Public Class RuleTests
         OpenPage()
         Click("cmdAdd")
         Find(Of TextBox)(Editor(), "txtMissiveFrequency").Text = "often"
-        Dim reason As String = Nothing
+        Dim errorShown = False
         Answer("MailBeat.EditStaleEmailRule.Load", Sub(message)
-                                                       reason = message.Controls.OfType(Of Label).Select(Function(l) l.Text).FirstOrDefault()
+                                                       errorShown = True
                                                        message.Close()
                                                    End Sub)
         Find(Of Button)(Editor(), "cmdOK").PerformClick()
         Application.DoEvents()
 
+        Assert.IsTrue(errorShown)
         Assert.IsNotNull(Editor())
         Assert.AreEqual(0, Stored().Count)
         Assert.IsFalse(PageControl(Of Button)("cmdAdd").Enabled)
