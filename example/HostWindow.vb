@@ -10,6 +10,7 @@ Public Class HostWindow
     Private ReadOnly m_apply As New Button With {.Text = "&Apply", .Enabled = False}
     Private ReadOnly m_revert As New Button With {.Text = "&Revert"}
     Private ReadOnly m_pageOn As New CheckBox With {.Text = "Page &enabled", .Checked = True, .AutoSize = True}
+    Private ReadOnly m_pageShown As New CheckBox With {.Text = "Page &shown", .Checked = True, .AutoSize = True}
     Private ReadOnly m_status As New Label With {.Dock = DockStyle.Bottom, .Height = 20}
 
     ''' <summary>
@@ -25,7 +26,7 @@ Public Class HostWindow
         Text = "MailBeat properties"
         ClientSize = New Size(490, 470)
         Dim buttons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
-        buttons.Controls.AddRange({m_apply, m_revert, m_pageOn})
+        buttons.Controls.AddRange({m_apply, m_revert, m_pageOn, m_pageShown})
         m_page.Dock = DockStyle.Fill
         m_pageApi.SetHost(Me)
         Controls.AddRange({m_page, buttons, m_status})
@@ -38,6 +39,7 @@ Public Class HostWindow
                                        OnStatusChange()
                                    End Sub
         AddHandler m_pageOn.CheckedChanged, Sub() m_pageApi.Enabled = m_pageOn.Checked
+        AddHandler m_pageShown.CheckedChanged, Sub() m_page.Visible = m_pageShown.Checked
         AddHandler Shown, Sub() m_pageApi.SendPropMessage("ResetHelpText", "")
     End Sub
 

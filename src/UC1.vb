@@ -152,13 +152,18 @@ Err_Handler:
         On Error GoTo Err_Handler
 
         Dim myNamespace As Outlook.NameSpace
+        Dim ix As Integer
         Dim LastLineNumber As Integer = 2
 
-        ' The new id and subject number are Count + 1. With 3 missives this gives id 4 and
-        ' "MailBeat Missive4". The missive joins m_missives only when AllDone reports OK.
+        ' The new id and subject number are one past the highest id listed, 1 when none is. With
+        ' ids 2 and 3 this gives id 4 and "MailBeat Missive4". The missive joins m_missives only
+        ' when AllDone reports OK.
         m_missive = New CMissive
-        m_missive.MissiveId = m_missives.Count + 1
-        m_missive.MissiveSubject = "MailBeat Missive" & (m_missives.Count + 1)
+        For ix = 0 To m_missives.Count - 1
+            m_missive.MissiveId = Math.Max(m_missive.MissiveId, m_missives.Item(ix).MissiveId)
+        Next
+        m_missive.MissiveId = m_missive.MissiveId + 1
+        m_missive.MissiveSubject = "MailBeat Missive" & m_missive.MissiveId
         m_missive.MissiveFrequency = 30
 
         If Not (m_missive Is Nothing) Then
@@ -597,9 +602,31 @@ Err_Handler:
 #End Region
 
 #Region " MailBeat hotspot functions "
+    ''' <summary>
+    ''' Each control's help text is its ToolTip1 text, keyed by the control's name. The mouse moving
+    ''' over any control of the page then sends that control's help to the host.
+    ''' </summary>
     Private Sub LoadHelpText()
+        m_helpTexts = New Dictionary(Of String, String)
+        LoadHelpTextFor(Me)
     End Sub
+    Private Sub LoadHelpTextFor(ByVal theParent As Control)
+        For Each objControl As Control In theParent.Controls
+            m_helpTexts(objControl.Name) = ToolTip1.GetToolTip(objControl)
+            AddHandler objControl.MouseMove, Sub(sender As Object, e As MouseEventArgs) HandleMouseMove(sender.Name)
+            LoadHelpTextFor(objControl)
+        Next
+    End Sub
+    ''' <summary>
+    ''' A control whose name is a key in m_langStrings takes that string as its text; the others
+    ''' keep the designer's.
+    ''' </summary>
     Private Sub SetControlsWithLocalStrings()
+        For Each theName In m_langStrings.Keys
+            For Each objControl In Me.Controls.Find(theName, True)
+                objControl.Text = m_langStrings(theName)
+            Next
+        Next
     End Sub
     ''' <summary>
     ''' An empty name always clears the help and resends m_errorState. A named control is only sent

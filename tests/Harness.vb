@@ -10,6 +10,7 @@ Public Class TestHost
     Public ReadOnly OutlookApplication As New Microsoft.Office.Interop.Outlook.Application
     Public StatusChanges As Integer
     Public HotHelps As Integer
+    Public HotHelp As String
 
     Public Sub OnStatusChange()
         StatusChanges += 1
@@ -17,6 +18,7 @@ Public Class TestHost
 
     Public Sub SetHotHelp(ByVal helpText As String, ByVal errorState As String)
         HotHelps += 1
+        HotHelp = helpText
     End Sub
 End Class
 
@@ -131,6 +133,14 @@ Public MustInherit Class PageHarness
         openBook()
         Return chosen
     End Function
+
+    ''' <summary>
+    ''' Moves the mouse over a control of the page, raising its MouseMove as the control does.
+    ''' </summary>
+    Protected Sub MoveMouseOver(ByVal name As String)
+        Dim onMouseMove = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        onMouseMove.Invoke(PageControl(Of Control)(name), {New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0)})
+    End Sub
 
     ''' <summary>
     ''' Types text into a recipient box as a user does, leaves the box, and opens the address book

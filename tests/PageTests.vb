@@ -174,6 +174,28 @@ Public Class PageTests
     End Sub
 
     <Test>
+    Public Sub MouseOverAControlSendsItsHelpOnceUntilReset()
+        OpenPage()
+        MoveMouseOver("cmdDelete")
+        Assert.AreEqual("Delete the selected missive.", Host.HotHelp)
+        Dim sent = Host.HotHelps
+        MoveMouseOver("cmdDelete")
+        Assert.AreEqual(sent, Host.HotHelps)
+
+        CType(Page, ElnetoInterfaceEngine.IModulePropAPI).SendPropMessage("ResetHelpText", "")
+        MoveMouseOver("cmdDelete")
+        Assert.AreEqual(sent + 1, Host.HotHelps)
+    End Sub
+
+    <Test>
+    Public Sub HostLanguageStringReplacesThatControlsText()
+        SaveSetting("Elneto", "MailBeat Language", "cmdAdd", "&New")
+        OpenPage()
+        Assert.AreEqual("&New", PageControl(Of Button)("cmdAdd").Text)
+        Assert.AreEqual("&Edit", PageControl(Of Button)("cmdEdit").Text)
+    End Sub
+
+    <Test>
     Public Sub ShowingThePageAgainReloadsTheStoredList()
         StoreMissives(1)
         OpenPage()

@@ -49,6 +49,22 @@ Public Class RuleTests
     End Sub
 
     <Test>
+    Public Sub NewMissiveAfterADeleteTakesAnIdThatNoListedMissiveHas()
+        StoreMissives(2)
+        OpenPage()
+        PageControl(Of ListView)("grdMissives").Items(0).Selected = True
+        Click("cmdDelete")
+        Click("cmdAdd")
+        Assert.AreEqual("MailBeat Missive3", Find(Of TextBox)(Editor(), "txtMissiveSubject").Text)
+        Find(Of Button)(Editor(), "cmdOK").PerformClick()
+        Assert.AreEqual("MailBeat Missive3", Stored().Find(3).MissiveSubject)
+
+        PageControl(Of ListView)("grdMissives").Items(1).Selected = True
+        Click("cmdEdit")
+        Assert.AreEqual("MailBeat Missive3", Find(Of TextBox)(Editor(), "txtMissiveSubject").Text)
+    End Sub
+
+    <Test>
     Public Sub EditAndDeleteComeBackAfterTheEditorOnlyWhenAMissiveIsListed()
         OpenPage()
         Click("cmdAdd")

@@ -43,6 +43,7 @@ Namespace C1.Win.C1FlexGrid
 
         Private m_settingWidth As Boolean
         Private m_selectionMode As SelectionModeEnum
+        Private m_currentItem As ListViewItem
 
         Public ReadOnly Rows As RowCollection
         Public ReadOnly Cols As ColumnCollection
@@ -125,6 +126,22 @@ Namespace C1.Win.C1FlexGrid
             m_settingWidth = True
             header.Width = width
             m_settingWidth = False
+        End Sub
+
+        ''' <summary>
+        ''' The grid keeps its current row while it has one: the ListView clears its selection after
+        ''' a mouse press in the empty area, and the row is selected again on the release. A double
+        ''' click there is a double click on the grid too; the ListView raises DoubleClick only on a row.
+        ''' </summary>
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            MyBase.OnMouseDown(e)
+            If SelectedItems.Count > 0 Then m_currentItem = SelectedItems(0)
+            If e.Clicks = 2 AndAlso GetItemAt(e.X, e.Y) Is Nothing Then OnDoubleClick(EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+            If SelectedItems.Count = 0 AndAlso Items.Contains(m_currentItem) Then m_currentItem.Selected = True
+            MyBase.OnMouseUp(e)
         End Sub
 
         Protected Overrides Sub OnColumnWidthChanged(ByVal e As ColumnWidthChangedEventArgs)
