@@ -254,11 +254,19 @@ Error_Handler:
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        ' Escape also lands here through CancelButton. Nothing in this class raises AllDone when
-        ' the window is closed from its title bar.
+        ' Escape also lands here through CancelButton. A close from the title bar is a Cancel too,
+        ' through FormClosed.
         m_result = MsgBoxResult.Cancel
         RaiseEvent AllDone(m_result)
         Me.Close()
+    End Sub
+
+    Private Sub frmModify_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' m_result is still unset only when neither OK nor Cancel raised AllDone.
+        If m_result = 0 Then
+            m_result = MsgBoxResult.Cancel
+            RaiseEvent AllDone(m_result)
+        End If
     End Sub
 
     ''' <summary>

@@ -82,6 +82,16 @@ Public Class RuleTests
     End Sub
 
     <Test>
+    Public Sub ClosingTheEditorFromItsTitleBarIsACancel()
+        OpenPage()
+        Click("cmdAdd")
+        Editor().Close()
+        Application.DoEvents()
+        Assert.IsTrue(PageControl(Of Button)("cmdAdd").Enabled)
+        Assert.AreEqual(0, Stored().Count)
+    End Sub
+
+    <Test>
     Public Sub UnreadableStoreReadsAsFalseAndIsLogged()
         StoreMissives(1)
         Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "MailBeat")
