@@ -444,6 +444,7 @@ Err_Handler:
         LastLineNumber = 8
         chkSendEmailTo.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionSendEmailWanted", CBool("False"))
         txtEmailTo.Text = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionMessageTo", "")
+        m_userGenerated = False
         chkDisplayNotification.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionShowWindowWanted", CBool("True"))
         chkPlaySound.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionPlaySoundWanted", CBool("False"))
         m_soundFileFullPath = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionPlaySoundFile", "")
@@ -740,6 +741,7 @@ Err_Handler:
                         m_senderEntryId = myRDOAddressEntry.EntryID
                         txtEmailTo.Text = m_senderName
                     End If
+                    m_userGenerated = False
                 End If
             End If
         End If
@@ -761,10 +763,10 @@ Err_Handler:
     End Sub
 
     ''' <summary>
-    ''' Only real keystrokes set this flag. Text assigned by the address-book picker fires no
-    ''' KeyPress, so the entry id it stored survives Validated.
+    ''' Typing, deleting or pasting sets this flag. The address-book picker and LoadValues clear it
+    ''' after they set the text, so the entry id picked survives Validated.
     ''' </summary>
-    Private Sub txtEmailTo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtEmailTo.KeyPress
+    Private Sub txtEmailTo_KeyPress(sender As Object, e As EventArgs) Handles txtEmailTo.KeyPress, txtEmailTo.TextChanged
         m_userGenerated = True
     End Sub
     ''' <summary>

@@ -182,7 +182,7 @@ Partial Class frmModify
         '
         'frmModify
         '
-        Me.AcceptButton = Me.cmdCancel
+        Me.AcceptButton = Me.cmdOK
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.AutoSize = True

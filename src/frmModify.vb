@@ -40,9 +40,9 @@ Public Class frmModify
     ''' <param name="sender">The text box.</param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub txtMissiveTo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMissiveTo.KeyPress
-        ' This flag marks the text as typed, so Validated knows to replace the stored sender
-        ' details.
+    Private Sub txtMissiveTo_KeyPress(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMissiveTo.KeyPress, txtMissiveTo.TextChanged
+        ' This flag marks the text as typed, deleted or pasted, so Validated knows to replace the
+        ' stored sender details.
         m_userGenerated = True
     End Sub
 
@@ -204,8 +204,8 @@ Public Class frmModify
                         m_senderEmailAddress = myRecipient.Address
                         m_senderEntryId = ""
 
-                        ' Setting Text here raises no KeyPress, so the Validated handler keeps
-                        ' these address book values, including the entry ID.
+                        ' The flag that setting Text raises is cleared below, so the Validated
+                        ' handler keeps these address book values, including the entry ID.
                         txtMissiveTo.Text = m_senderName
                     Else
                         GlobalShared.WriteToLog("SelectTo", "MyAddressEntry is valid", False)
@@ -216,6 +216,7 @@ Public Class frmModify
 
                         txtMissiveTo.Text = m_senderName
                     End If
+                    m_userGenerated = False
                 End If
             End If
         End If
@@ -236,12 +237,12 @@ Error_Handler:
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         On Error GoTo Error_Handler
+        ' CInt rounds halves to even, so "2.5" gives 2 and "3.5" gives 4. Empty or non-numeric
+        ' text raises an error before the missive is changed, so the message is shown, AllDone is
+        ' not raised and the form stays open.
+        m_missive.MissiveFrequency = CInt(txtMissiveFrequency.Text)
         m_missive.MissiveTo = txtMissiveTo.Text
         m_missive.MissiveSubject = txtMissiveSubject.Text
-        ' CInt rounds halves to even, so "2.5" gives 2 and "3.5" gives 4. Empty or non-numeric
-        ' text raises an error, so the message is shown, AllDone is not raised and the form stays
-        ' open.
-        m_missive.MissiveFrequency = CInt(txtMissiveFrequency.Text)
         m_result = MsgBoxResult.Ok
         ' AllDone is raised before Close. The result is passed ByRef, so a handler sees Ok or
         ' Cancel and could replace it.

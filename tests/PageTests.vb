@@ -41,6 +41,14 @@ Public Class PageTests
         Find(Of Button)(Editor(), "cmdCancel").PerformClick()
         Application.DoEvents()
         Assert.AreEqual(3, Stored().Count)
+
+        Click("cmdAdd")
+        Dim box = Find(Of TextBox)(Editor(), "txtMissiveTo")
+        box.Text = "pressed enter"
+        box.Focus()
+        GetType(Control).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {Keys.Enter})
+        Application.DoEvents()
+        Assert.AreEqual("pressed enter", Stored().Find(4).MissiveTo)
     End Sub
 
     <Test>
