@@ -47,12 +47,12 @@ Public Class UC1
     Private m_userGenerated As Boolean
 
     Private Const m_colMissiveId = 0
-    Private Const m_colMissiveTo = 0
-    Private Const m_colMissiveSubject = 0
-    Private Const m_colFrequency = 0
-    Private Const m_colLastSent = 0
-    Private Const m_colWaitingForResponse = 0
-    Private Const m_colLastResponseReceived = 0
+    Private Const m_colMissiveTo = 1
+    Private Const m_colMissiveSubject = 2
+    Private Const m_colFrequency = 3
+    Private Const m_colLastSent = 4
+    Private Const m_colWaitingForResponse = 5
+    Private Const m_colLastResponseReceived = 6
 
 #End Region
 
@@ -201,7 +201,7 @@ Err_Handler:
         Dim LastLineNumber As Integer = 2
         ' The missive id is read from hidden column 0 of the selected row, not from the row index.
         ' Ids survive deletes and re-sorting this way.
-        Dim ix As Integer = CInt(grdMissives.Item(grdMissives.RowSel, 0))
+        Dim ix As Integer = CInt(grdMissives.Item(grdMissives.RowSel, m_colMissiveId))
 
         m_missive = m_missives.Find(ix)
         If Not (m_missive Is Nothing) Then
@@ -236,7 +236,7 @@ Err_Handler:
         Dim ix As Integer
         Dim LastLineNumber As Integer = 2
 
-        ix = CInt(grdMissives.Item(grdMissives.RowSel, 0))
+        ix = CInt(grdMissives.Item(grdMissives.RowSel, m_colMissiveId))
         m_missive = m_missives.Find(ix)
         If Not (m_missive Is Nothing) Then
 
@@ -381,12 +381,12 @@ Err_Handler:
     ''' stored as text and read back by LoadValues.
     ''' </summary>
     Public Sub Apply() Implements ElnetoInterfaceEngine.IModulePropAPI.Apply
-        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthTo", CStr(grdMissives.Cols(1).Width))
-        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthSubject", CStr(grdMissives.Cols(2).Width))
-        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthFrequency", CStr(grdMissives.Cols(3).Width))
-        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastSent", CStr(grdMissives.Cols(4).Width))
-        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthWaitingForResponse", CStr(grdMissives.Cols(5).Width))
-        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastResponseReceived", CStr(grdMissives.Cols(6).Width))
+        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthTo", CStr(grdMissives.Cols(m_colMissiveTo).Width))
+        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthSubject", CStr(grdMissives.Cols(m_colMissiveSubject).Width))
+        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthFrequency", CStr(grdMissives.Cols(m_colFrequency).Width))
+        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastSent", CStr(grdMissives.Cols(m_colLastSent).Width))
+        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthWaitingForResponse", CStr(grdMissives.Cols(m_colWaitingForResponse).Width))
+        SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastResponseReceived", CStr(grdMissives.Cols(m_colLastResponseReceived).Width))
 
         SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "TimerEnabled", chkTimerEnabled.Checked)
         SaveSetting(YSUtil_GetAppTitle(), "MailBeat", "TimerGranularity", txtTimerGranularity.Text)
@@ -517,43 +517,43 @@ Err_Handler:
         grdMissives.Cols(m_colMissiveId).DataType = GetType(Integer)
         grdMissives.Cols(m_colMissiveId).Caption = "Id"
 
-        grdMissives.Cols(1).Name = "MissiveTo"
-        grdMissives.Cols(1).Visible = True
+        grdMissives.Cols(m_colMissiveTo).Name = "MissiveTo"
+        grdMissives.Cols(m_colMissiveTo).Visible = True
         ' Widths come from the values saved by Apply. CInt raises an error if a stored value is
         ' not numeric.
-        grdMissives.Cols(1).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthTo", CStr(100)))
-        grdMissives.Cols(1).DataType = GetType(String)
-        grdMissives.Cols(1).Caption = "To"
+        grdMissives.Cols(m_colMissiveTo).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthTo", CStr(100)))
+        grdMissives.Cols(m_colMissiveTo).DataType = GetType(String)
+        grdMissives.Cols(m_colMissiveTo).Caption = "To"
 
-        grdMissives.Cols(2).Name = "MissiveSubject"
-        grdMissives.Cols(2).Visible = True
-        grdMissives.Cols(2).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthSubject", CStr(100)))
-        grdMissives.Cols(2).DataType = GetType(String)
-        grdMissives.Cols(2).Caption = "Missive Subject"
+        grdMissives.Cols(m_colMissiveSubject).Name = "MissiveSubject"
+        grdMissives.Cols(m_colMissiveSubject).Visible = True
+        grdMissives.Cols(m_colMissiveSubject).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthSubject", CStr(100)))
+        grdMissives.Cols(m_colMissiveSubject).DataType = GetType(String)
+        grdMissives.Cols(m_colMissiveSubject).Caption = "Missive Subject"
 
-        grdMissives.Cols(3).Name = "MissiveFrequency"
-        grdMissives.Cols(3).Visible = True
-        grdMissives.Cols(3).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthFrequency", CStr(50)))
-        grdMissives.Cols(3).DataType = GetType(String)
-        grdMissives.Cols(3).Caption = "Frequency"
+        grdMissives.Cols(m_colFrequency).Name = "MissiveFrequency"
+        grdMissives.Cols(m_colFrequency).Visible = True
+        grdMissives.Cols(m_colFrequency).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthFrequency", CStr(50)))
+        grdMissives.Cols(m_colFrequency).DataType = GetType(String)
+        grdMissives.Cols(m_colFrequency).Caption = "Frequency"
 
-        grdMissives.Cols(4).Name = "LastSent"
-        grdMissives.Cols(4).Visible = True
-        grdMissives.Cols(4).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastSent", CStr(50)))
-        grdMissives.Cols(4).DataType = GetType(String)
-        grdMissives.Cols(4).Caption = "Last Sent"
+        grdMissives.Cols(m_colLastSent).Name = "LastSent"
+        grdMissives.Cols(m_colLastSent).Visible = True
+        grdMissives.Cols(m_colLastSent).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastSent", CStr(50)))
+        grdMissives.Cols(m_colLastSent).DataType = GetType(String)
+        grdMissives.Cols(m_colLastSent).Caption = "Last Sent"
 
-        grdMissives.Cols(5).Name = "WaitingForResponse"
-        grdMissives.Cols(5).Visible = True
-        grdMissives.Cols(5).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthWaitingForResponse", CStr(50)))
-        grdMissives.Cols(5).DataType = GetType(Boolean)
-        grdMissives.Cols(5).Caption = "Waiting For Response"
+        grdMissives.Cols(m_colWaitingForResponse).Name = "WaitingForResponse"
+        grdMissives.Cols(m_colWaitingForResponse).Visible = True
+        grdMissives.Cols(m_colWaitingForResponse).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthWaitingForResponse", CStr(50)))
+        grdMissives.Cols(m_colWaitingForResponse).DataType = GetType(Boolean)
+        grdMissives.Cols(m_colWaitingForResponse).Caption = "Waiting For Response"
 
-        grdMissives.Cols(6).Name = "LastResponseReceived"
-        grdMissives.Cols(6).Visible = True
-        grdMissives.Cols(6).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastResponseReceived", CStr(50)))
-        grdMissives.Cols(6).DataType = GetType(String)
-        grdMissives.Cols(6).Caption = "Last Response Received"
+        grdMissives.Cols(m_colLastResponseReceived).Name = "LastResponseReceived"
+        grdMissives.Cols(m_colLastResponseReceived).Visible = True
+        grdMissives.Cols(m_colLastResponseReceived).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastResponseReceived", CStr(50)))
+        grdMissives.Cols(m_colLastResponseReceived).DataType = GetType(String)
+        grdMissives.Cols(m_colLastResponseReceived).Caption = "Last Response Received"
 
         grdMissives.ExtendLastCol = True
     End Sub
