@@ -201,9 +201,9 @@ Err_Handler:
         Dim LastLineNumber As Integer = 2
         ' The missive id is read from hidden column 0 of the selected row, not from the row index.
         ' Ids survive deletes and re-sorting this way.
-        Dim ix As Integer = CInt(grdMissives.Item(grdMissives.RowSel, m_colMissiveId))
+        Dim missiveId As Integer = CInt(grdMissives.Item(grdMissives.RowSel, m_colMissiveId))
 
-        m_missive = m_missives.Find(ix)
+        m_missive = m_missives.Find(missiveId)
         If Not (m_missive Is Nothing) Then
             LastLineNumber = 4
             myNamespace = m_host.OutlookApplication.GetNamespace("MAPI")
@@ -233,17 +233,17 @@ Err_Handler:
     Private Sub cmdDelete_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdDelete.Click
         On Error GoTo Err_Handler
 
-        Dim ix As Integer
+        Dim missiveId As Integer
         Dim LastLineNumber As Integer = 2
 
-        ix = CInt(grdMissives.Item(grdMissives.RowSel, m_colMissiveId))
-        m_missive = m_missives.Find(ix)
+        missiveId = CInt(grdMissives.Item(grdMissives.RowSel, m_colMissiveId))
+        m_missive = m_missives.Find(missiveId)
         If Not (m_missive Is Nothing) Then
 
             LastLineNumber = 4
             ' Deletion is saved at once with no confirmation, and the grid is rebuilt from the
             ' list.
-            m_missives.Remove(ix)
+            m_missives.Remove(missiveId)
 
             LastLineNumber = 6
             m_missives.Save()
@@ -657,7 +657,7 @@ Err_Handler:
 
         Dim myOlApp As Microsoft.Office.Interop.Outlook.Application = m_host.OutlookApplication
         Dim myOlNs As Microsoft.Office.Interop.Outlook.NameSpace = myOlApp.GetNamespace("MAPI")
-        Dim oCalendarFolder As Redemption.RDOFolder
+        Dim oInboxFolder As Redemption.RDOFolder
         Dim objRDOItems As Redemption.RDOItems
         Dim objRDOMail As Redemption.RDOMail
         Dim myRDOAddressBook As Redemption.RDOAddressBook
@@ -677,8 +677,8 @@ Err_Handler:
         If CStr(m_senderName) <> "" Then
             'It may seem weird to start with the last email received, but using Outlook fixes the issue with ambiguous addressing in the GAL with a collection of entries in exchange server.
             bResolved = False
-            oCalendarFolder = m_rdoSession.GetDefaultFolder(Redemption.rdoDefaultFolders.olFolderInbox)
-            objRDOItems = oCalendarFolder.Items
+            oInboxFolder = m_rdoSession.GetDefaultFolder(Redemption.rdoDefaultFolders.olFolderInbox)
+            objRDOItems = oInboxFolder.Items
             ' A scratch message in the Inbox is used only as a place to resolve recipients. It is
             ' deleted before the address book is shown.
             objRDOMail = objRDOItems.Add
@@ -749,7 +749,7 @@ Err_Handler:
 
         objRDOMail = Nothing
         objRDOItems = Nothing
-        oCalendarFolder = Nothing
+        oInboxFolder = Nothing
         myRDOAddressBook = Nothing
         myRDOAddressEntry = Nothing
         myMissiveToRDORecipient = Nothing
