@@ -432,21 +432,21 @@ Err_Handler:
         LastLineNumber = 4
         chkTimerEnabled.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "TimerEnabled", True)
         ' Default is 30 minutes if nothing is saved, replacing the designer's 15.
-        txtTimerGranularity.Text = GetSetting(YSUtil_GetAppTitle, "MailBeat", "TimerGranularity", CType(30, String))
+        txtTimerGranularity.Text = GetSetting(YSUtil_GetAppTitle, "MailBeat", "TimerGranularity", "30")
         m_missiveFolderEntryId = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "MissiveFolderEntryId", "")
         m_missiveFolderStoreId = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "MissiveFolderStoreId", "")
         txtMonitorOutlookFolder.Text = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "MissiveFolderFullPath", "")
-        chkRepliesFromThisMachineWanted.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "RepliesFromThisMachineWanted", CBool("True"))
-        chkDeleteMissivesWanted.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "DeleteMissivesWanted", CBool("False"))
+        chkRepliesFromThisMachineWanted.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "RepliesFromThisMachineWanted", True)
+        chkDeleteMissivesWanted.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "DeleteMissivesWanted", False)
         ' Reset so the restart prompt in Apply follows only a folder pick made after this load.
         m_userChangedFolder = False
 
         LastLineNumber = 8
-        chkSendEmailTo.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionSendEmailWanted", CBool("False"))
+        chkSendEmailTo.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionSendEmailWanted", False)
         txtEmailTo.Text = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionMessageTo", "")
         m_userGenerated = False
-        chkDisplayNotification.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionShowWindowWanted", CBool("True"))
-        chkPlaySound.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionPlaySoundWanted", CBool("False"))
+        chkDisplayNotification.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionShowWindowWanted", True)
+        chkPlaySound.Checked = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionPlaySoundWanted", False)
         m_soundFileFullPath = GetSetting(YSUtil_GetAppTitle(), "MailBeat", "ActionPlaySoundFile", "")
         txtWavFile.Text = m_soundFileFullPath
 
@@ -463,15 +463,11 @@ Err_Handler:
     ''' resend help.
     ''' </summary>
     Public Function SendPropMessage(ByRef theMessage As String, ByRef theData As String) As String Implements ElnetoInterfaceEngine.IModulePropAPI.SendPropMessage
-        Dim result As String
-
-        result = "ok"
-
         If theMessage = "ResetHelpText" Then
             m_lastHotHelp = ""
         End If
 
-        Return result
+        Return "ok"
     End Function
 #End Region
 
@@ -486,7 +482,6 @@ Err_Handler:
         If Me.Visible = True Then
             WriteToLog("UC1_VisibleChanged", "Prop is now visible", False)
 
-            m_missives = Nothing
             m_missives = New CMissives  'We want to drop any changes not saved.
             m_missives.Load()
             InitializeGrid()
@@ -521,37 +516,37 @@ Err_Handler:
         grdMissives.Cols(m_colMissiveTo).Visible = True
         ' Widths come from the values saved by Apply. CInt raises an error if a stored value is
         ' not numeric.
-        grdMissives.Cols(m_colMissiveTo).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthTo", CStr(100)))
+        grdMissives.Cols(m_colMissiveTo).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthTo", "100"))
         grdMissives.Cols(m_colMissiveTo).DataType = GetType(String)
         grdMissives.Cols(m_colMissiveTo).Caption = "To"
 
         grdMissives.Cols(m_colMissiveSubject).Name = "MissiveSubject"
         grdMissives.Cols(m_colMissiveSubject).Visible = True
-        grdMissives.Cols(m_colMissiveSubject).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthSubject", CStr(100)))
+        grdMissives.Cols(m_colMissiveSubject).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthSubject", "100"))
         grdMissives.Cols(m_colMissiveSubject).DataType = GetType(String)
         grdMissives.Cols(m_colMissiveSubject).Caption = "Missive Subject"
 
         grdMissives.Cols(m_colFrequency).Name = "MissiveFrequency"
         grdMissives.Cols(m_colFrequency).Visible = True
-        grdMissives.Cols(m_colFrequency).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthFrequency", CStr(50)))
+        grdMissives.Cols(m_colFrequency).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthFrequency", "50"))
         grdMissives.Cols(m_colFrequency).DataType = GetType(String)
         grdMissives.Cols(m_colFrequency).Caption = "Frequency"
 
         grdMissives.Cols(m_colLastSent).Name = "LastSent"
         grdMissives.Cols(m_colLastSent).Visible = True
-        grdMissives.Cols(m_colLastSent).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastSent", CStr(50)))
+        grdMissives.Cols(m_colLastSent).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastSent", "50"))
         grdMissives.Cols(m_colLastSent).DataType = GetType(String)
         grdMissives.Cols(m_colLastSent).Caption = "Last Sent"
 
         grdMissives.Cols(m_colWaitingForResponse).Name = "WaitingForResponse"
         grdMissives.Cols(m_colWaitingForResponse).Visible = True
-        grdMissives.Cols(m_colWaitingForResponse).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthWaitingForResponse", CStr(50)))
+        grdMissives.Cols(m_colWaitingForResponse).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthWaitingForResponse", "50"))
         grdMissives.Cols(m_colWaitingForResponse).DataType = GetType(Boolean)
         grdMissives.Cols(m_colWaitingForResponse).Caption = "Waiting For Response"
 
         grdMissives.Cols(m_colLastResponseReceived).Name = "LastResponseReceived"
         grdMissives.Cols(m_colLastResponseReceived).Visible = True
-        grdMissives.Cols(m_colLastResponseReceived).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastResponseReceived", CStr(50)))
+        grdMissives.Cols(m_colLastResponseReceived).Width = CInt(GetSetting(YSUtil_GetAppTitle(), "MailBeat", "WidthLastResponseReceived", "50"))
         grdMissives.Cols(m_colLastResponseReceived).DataType = GetType(String)
         grdMissives.Cols(m_colLastResponseReceived).Caption = "Last Response Received"
 
@@ -674,7 +669,7 @@ Err_Handler:
         myMissiveToRDORecipients = Nothing
 
         'Construct an address resolver recipients collection.
-        If CStr(m_senderName) <> "" Then
+        If m_senderName <> "" Then
             'It may seem weird to start with the last email received, but using Outlook fixes the issue with ambiguous addressing in the GAL with a collection of entries in exchange server.
             bResolved = False
             oInboxFolder = m_rdoSession.GetDefaultFolder(Redemption.rdoDefaultFolders.olFolderInbox)
@@ -687,7 +682,7 @@ Err_Handler:
 
             ' Resolution order is entry id, then display name, then raw address. The first that
             ' resolves wins, and if none resolves the list is cleared so the dialog opens empty.
-            If CStr(m_senderEntryId) <> "" Then
+            If m_senderEntryId <> "" Then
                 'Prefer to use the entryid of the object if it's available.
                 myRDOAddressEntry = m_rdoSession.GetAddressEntryFromID(m_senderEntryId)
                 myMissiveToRDORecipient = objRDOMail.Recipients.Add(myRDOAddressEntry)
@@ -722,7 +717,6 @@ Err_Handler:
                 myMissiveToRDORecipient = myChosenRecipients.Item(1)
                 If Not (myMissiveToRDORecipient Is Nothing) Then
                     WriteToLog("SelectTo", "MyRecipient is valid", False)
-                    myRDOAddressEntry = Nothing
                     myRDOAddressEntry = myMissiveToRDORecipient.AddressEntry
                     ' Without an address entry the recipient is treated as SMTP and the entry id
                     ' is cleared. The next open then resolves by name or address.

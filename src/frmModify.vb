@@ -71,7 +71,6 @@ Public Class frmModify
             olNamespace = m_olNamespace
         End Get
         Set(ByVal value As Outlook.NameSpace)
-            m_olNamespace = Nothing
             m_olNamespace = value
         End Set
     End Property
@@ -81,7 +80,6 @@ Public Class frmModify
             Missive = m_missive
         End Get
         Set(ByVal value As MailBeat.MailBeatShared.CMissive)
-            m_missive = Nothing
             m_missive = value
         End Set
     End Property
@@ -193,7 +191,6 @@ Public Class frmModify
                 myRecipient = myChosenRecipients.Item(1)
                 If Not myRecipient Is Nothing Then
                     GlobalShared.WriteToLog("SelectTo", "MyRecipient is valid", False)
-                    myAddressEntry = Nothing
                     myAddressEntry = myRecipient.AddressEntry
                     ' A recipient without an address entry is stored as SMTP from its own name and
                     ' address, with no entry ID.
