@@ -11,8 +11,6 @@ Public Class UC1
 
 #Region " MailBeat.vbp: UC1.ctl "
 
-#Region " "
-
     '---------------------------------------------------------------------------------------
     ' Module    : UC1
     ' Purpose   : Contains property settings for the MailBeat module.
@@ -867,9 +865,9 @@ Err_Handler:
         Next
 
         If i > 0 Then
-            strPath = Path.Substring(0, i + 1) ' strPath now includes file name
+            strPath = Path.Substring(0, i + 1) ' strPath is the folder, with its separator
             Try
-                strName = Path.Substring(i + 1) ' strName = strPath less file name
+                strName = Path.Substring(i + 1) ' strName is the name that follows it
             Catch ex As Exception
                 strName = ""
             End Try
@@ -890,8 +888,6 @@ Err_Handler:
 
     Private Sub C1DockingTabPage1_Click(sender As Object, e As EventArgs) Handles C1DockingTabPage1.Click
     End Sub
-
-#End Region
 
 #End Region
 End Class
